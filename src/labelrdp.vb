@@ -101,8 +101,6 @@ Public Class labelrdp
 
                 e.Graphics.BeginContainer()
 
-                e.Graphics.Dispose()
-
             End If
 
         Catch ex As Exception
