@@ -19,7 +19,6 @@ Public Class labelrdp
         ' Tab headers are only drawn through DrawItem when DrawMode is owner draw, so the close
         ' mark depends on this setting.
         Me.TabControl1.DrawMode = TabDrawMode.OwnerDrawFixed
-        AddHandler TabControl1.DrawItem, AddressOf TabControl1_DrawItem
     End Sub
     ''' <summary>
     ''' 标签页重绘
@@ -99,14 +98,17 @@ Public Class labelrdp
 
                 e.Graphics.DrawLine(pen1, rect2Start, rect2End)
 
-                e.Graphics.BeginContainer()
+                pen1.Dispose()
 
             End If
 
         Catch ex As Exception
 
         Finally
-
+            If closeFont IsNot Nothing Then closeFont.Dispose()
+            If bgBrush IsNot Nothing Then bgBrush.Dispose()
+            If newFont IsNot Nothing AndAlso newFont IsNot e.Font Then newFont.Dispose()
+            If textBrush IsNot Nothing AndAlso textBrush IsNot Brushes.Black Then textBrush.Dispose()
         End Try
     End Sub
     ''' <summary>
