@@ -28,7 +28,7 @@ Public Class Register
     ''' <param name="s"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub igv_Load(ByVal s As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub Register_Load(ByVal s As Object, ByVal e As EventArgs) Handles Me.Load
         Me.MachineNum.Text = StartupHelper.GetRegistryKeyName()
     End Sub
 
@@ -38,9 +38,8 @@ Public Class Register
     ''' <param name="s"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks> 
-    Private Sub ig_FormClosed(ByVal s As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        Dim nRt As Boolean = Not (Me.PForm Is Nothing)
-        If (nRt) Then
+    Private Sub Register_FormClosed(ByVal s As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If Me.PForm IsNot Nothing Then
             Me.PForm.Activate()
         End If
         ' Set on every close, including Cancel.
