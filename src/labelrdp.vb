@@ -28,7 +28,6 @@ Public Class labelrdp
     ''' <remarks></remarks>
     Private Sub TabControl1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles TabControl1.DrawItem
         Dim newFont As Font = Nothing
-        Dim closeFont As Font = Nothing
         Dim textBrush As Brush = Nothing
         Dim bgBrush As Brush = Nothing
         Dim isSelected As Boolean
@@ -38,14 +37,9 @@ Public Class labelrdp
         Dim rect1End As Drawing.Point
         Dim rect2Start As Drawing.Point
         Dim rect2End As Drawing.Point
-        Dim bHasRight As Boolean
         Try
-            closeFont = New Font("SYSTEM", 10)
-
             ' DrawItem can arrive with an index past the last page, so nothing is drawn for it.
-            bHasRight = (Me.TabControl1.TabPages.Count > e.Index)
-
-            If bHasRight Then
+            If Me.TabControl1.TabPages.Count > e.Index Then
 
                 rect1 = Me.TabControl1.GetTabRect(e.Index)
 
@@ -76,8 +70,8 @@ Public Class labelrdp
                 e.Graphics.DrawString(Me.TabControl1.TabPages(e.Index).Text, newFont, textBrush, rect1.X + 2, rect1.Y + 2)
 
                 ' The close mark is a 10 by 10 box inset 3 pixels from the tab's right edge. For a
-                ' tab at X 100 and width 80, the box spans 187 to 197 and the cross lines run from
-                ' 190 to 194.
+                ' tab at X 100 and width 80, the box spans 167 to 177 and the cross lines run from
+                ' 170 to 174.
                 rect1.Offset(rect1.Width - (size + 3), 2)
 
                 rect1.Width = size
@@ -105,7 +99,6 @@ Public Class labelrdp
         Catch ex As Exception
 
         Finally
-            If closeFont IsNot Nothing Then closeFont.Dispose()
             If bgBrush IsNot Nothing Then bgBrush.Dispose()
             If newFont IsNot Nothing AndAlso newFont IsNot e.Font Then newFont.Dispose()
             If textBrush IsNot Nothing AndAlso textBrush IsNot Brushes.Black Then textBrush.Dispose()
@@ -118,18 +111,12 @@ Public Class labelrdp
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub TabControl1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControl1.MouseClick
-        Dim leftBtn As Boolean
         Dim rect As Rectangle
-        Dim size, cx, cy As Integer
-        Dim closeTabRect As Boolean
-        Dim clickOnTab As Boolean
-        Dim showCloseRect As Boolean
+        Dim size As Integer
+        Dim onCloseMark As Boolean
         Try
             size = 10
-            leftBtn = e.Button = MouseButtons.Left
-            If leftBtn Then
-                cy = e.Y
-                cx = e.X
+            If e.Button = MouseButtons.Left Then
                 ' The hit test uses only the selected tab's rectangle, with the same offset and
                 ' size as the drawn mark. With no selected tab, GetTabRect throws and the outer
                 ' Catch ends the handler.
@@ -139,15 +126,11 @@ Public Class labelrdp
                 rect.Width = size
                 rect.Height = size
                 ' Strict comparisons leave out clicks on the mark's border pixels.
-                closeTabRect = cx > rect.X And cx < rect.Right And cy > rect.Y And cy < rect.Bottom
+                onCloseMark = e.X > rect.X And e.X < rect.Right And e.Y > rect.Y And e.Y < rect.Bottom
 
-                clickOnTab = closeTabRect And TabControl1.SelectedIndex > -1
+                If onCloseMark And TabControl1.SelectedIndex > -1 Then
 
-                If clickOnTab Then
-
-                    showCloseRect = AppConstants.Globals.RdpWindows.ContainsKey(TabControl1.SelectedTab.Handle)
-
-                    If showCloseRect Then
+                    If AppConstants.Globals.RdpWindows.ContainsKey(TabControl1.SelectedTab.Handle) Then
 
                         Try
 
@@ -167,8 +150,6 @@ Public Class labelrdp
                             AppConstants.Globals.RdpWindows.Remove(Me.TabControl1.SelectedTab.Handle)
 
                         Catch ex As Exception
-
-                        Finally
 
                         End Try
 
@@ -195,23 +176,20 @@ Public Class labelrdp
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub TabControl1_Selected(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabControl1.Selected
-        Dim sysTabSelected As Boolean
         Try
             ' A Selected event with index -1 starts the close timer.
-            sysTabSelected = e.TabPageIndex = -1
-            If sysTabSelected Then
+            If e.TabPageIndex = -1 Then
                 TClose.Enabled = True
             End If
         Catch ex As Exception
 
-        Finally
         End Try
     End Sub
     ''' <summary>
     ''' 延迟关闭窗口
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub RunReconnectLoop()
+    Public Sub RunDelayedCloseLoop()
         ' ShouldReconnect is checked before each one-second sleep, so the loop ends only when it
         ' becomes True. Until then, every pass re-enables TClose on the UI thread.
         While True
@@ -224,8 +202,6 @@ Public Class labelrdp
                 SafeInvoke(New Launcher.InvokeHandler(AddressOf StartCloseTimer))
 
             Catch ex As Exception
-
-            Finally
 
             End Try
         End While
@@ -250,33 +226,26 @@ Public Class labelrdp
             End If
         Catch ex As Exception
 
-        Finally
-
         End Try
     End Sub
     Private Sub labelrdp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim timeout As Boolean
-        Dim hideWindow As Boolean
-
         ' If any session reports 2 for the looked-up property, the close is cancelled. isClosing
         ' is never cleared here, so at most one loop thread is started for each form.
         For Each item In AppConstants.Globals.RdpWindows
             Try
                 If CallByName(AppConstants.Globals.RdpWindows(item.Key), StringPool.ResourceLookup.GetString(17886), CallType.Get) = 2 Then
 
-                    timeout = (isClosing <> True)
-                    If timeout Then
+                    If Not isClosing Then
                         isClosing = True
                         ShouldReconnect = False
-                        Dim thread As New Thread(AddressOf RunReconnectLoop)
+                        Dim thread As New Thread(AddressOf RunDelayedCloseLoop)
                         thread.IsBackground = True
                         thread.Start()
                     End If
 
                     ' ShouldReconnect was set False on the first pass, so the window hides. The
                     ' close is cancelled either way.
-                    hideWindow = Not ShouldReconnect
-                    If hideWindow Then
+                    If Not ShouldReconnect Then
                         Me.Hide()
                     End If
 
@@ -303,8 +272,6 @@ Public Class labelrdp
 
                 Catch ex As Exception
 
-                Finally
-
                 End Try
             Next
 
@@ -314,7 +281,6 @@ Public Class labelrdp
             AppConstants.Globals.RdpWindows.Clear()
         Catch ex As Exception
 
-        Finally
         End Try
     End Sub
 
@@ -327,8 +293,7 @@ Public Class labelrdp
 
 
     Private Sub labelrdp_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        Dim active As Boolean = Me.TabControl1.SelectedIndex > -1
-        If active Then
+        If Me.TabControl1.SelectedIndex > -1 Then
             Try
 
                 Dim wnd As Object
